@@ -1,0 +1,35 @@
+Imports System.Collections
+Public Class SorterClass
+
+
+    Implements System.Collections.IComparer
+    Public Cnt As Int32
+    Public Function Compare(ByVal a As Object, _
+    ByVal b As Object) _
+    As Integer _
+    Implements IComparer.Compare
+
+
+        ' Cast the objects to be compared to TreeNode objects.
+        Dim Lft As String = CType(b, TreeNode).Text
+        ' Operands are swapped and the result negated, giving plain ascending text order.
+        Dim Rgt As String = CType(a, TreeNode).Text
+        Dim Compare_result As Integer = String.Compare(Lft, Rgt)
+        Compare_result *= -1
+        ' "with" entries sort first whatever b is.
+        If CType(a, TreeNode).Text = "with" Then Return -1
+        If Microsoft.VisualBasic.Left(CType(a, TreeNode).Text, 5) = "with " Then Return -1
+        ' Children of a "with weight of" node sort by ImageKey, not text.
+        If CType(a, TreeNode).Level > 0 Then
+            If CType(a, TreeNode).Parent.Text.ToUpper = "WITH WEIGHT OF" Then
+                Dim X As Char() = CType(a, TreeNode).ImageKey.ToCharArray
+                Dim Y As Char() = CType(b, TreeNode).ImageKey.ToCharArray
+                Return String.Compare(New String(X), New String(Y))
+            End If
+        End If
+
+        Return Compare_result
+    End Function 'Compare
+
+
+End Class
