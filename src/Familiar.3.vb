@@ -6,7 +6,7 @@ Partial Public Class Familiar
     ''' </summary>
     Dim Sql_str As String
     Dim dt As DataTable
-    Dim Sql As CM
+    Dim Sql As New CM
 
 
     Public Sub GetData_Combo(ByVal Optional Combo As ComboBox = Nothing)
@@ -184,11 +184,6 @@ Partial Public Class Familiar
                         Combo.DataSource = dt
                         Combo.DisplayMember = "ItemSelect"
                         Combo.ValueMember = "Range"
-
-                        For i = 0 To dt.Rows.Count - 1
-                            Combo.Items.Add(dt.Rows(i).Item("ItemSelect").ToString)
-                            Combo.ValueMember = dt.Rows(i).Item("Range").ToString
-                        Next
 
                     End If
                 Catch ex As Exception
@@ -482,14 +477,7 @@ Partial Public Class Familiar
         ' The description filter applies only while Comb_1 is shown and holds a real choice.
         If Comb_1.Text <> "請選擇" And Comb_1.Visible Then
             If Rad_A.Checked Then
-
-                ' Only the first apostrophe is doubled. For example, a'b'c becomes a''b'c. Under
-                ' Rad_B the text is passed unchanged.
-                If InStr(Comb_1.Text, "'") > 0 Then
-                    Tmp_val = Mid(Comb_1.Text, 1, InStr(Comb_1.Text, "'")) & "'" & Mid(Comb_1.Text, InStr(Comb_1.Text, "'") + 1)
-                Else
-                    Tmp_val = Comb_1.Text
-                End If
+                Tmp_val = Comb_1.Text
                 Sql_str &= " And  a.icd9_desc=@te "
                 objPRAdap.Add("te", OleDbType.VarChar)
                 objPRAdap.Item("te").Value = Tmp_val

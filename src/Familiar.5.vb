@@ -572,9 +572,9 @@ Partial Public Class Familiar
     End Sub
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
-        ' Export needs RowCount of 2 or more. A grid holding one row is treated as empty. This
-        ' button checks DataGridView1 (tab 0), and Button5 checks DataGridView2 (tab 1).
-        If DataGridView1.RowCount - 1 <= 0 Then
+        ' Export needs at least one row. This button checks DataGridView1 (tab 0), and Button5
+        ' checks DataGridView2 (tab 1).
+        If DataGridView1.RowCount <= 0 Then
             MsgBox("尚無資料可匯出", vbCritical, "聯凱生醫資訊開發")
             Exit Sub
         End If
@@ -601,7 +601,7 @@ Partial Public Class Familiar
     End Sub
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
-        If DataGridView2.RowCount - 1 <= 0 Then
+        If DataGridView2.RowCount <= 0 Then
             MsgBox("尚無資料可匯出", vbCritical, "聯凱生醫資訊開發")
             Exit Sub
         End If

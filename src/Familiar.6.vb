@@ -105,17 +105,16 @@ Partial Public Class Familiar
                         dg = DataGridView1
 
 
-                        ' The range stops at RowCount - 2, so the grid's last row is not written;
-                        ' 5 rows write indices 0 to 3.
-                        For Irow As Long = 0 To dg.RowCount - 2
-                            ' The diagnosis grid holds code and name in columns 2 and 3, the
-                            ' procedure grid in 1 and 2; an empty cell value throws on ToString.
-                            newline = newline + dg.Rows.Item(Irow).Cells(2).Value.ToString.Trim + "|" + dg.Rows.Item(Irow).Cells(3).Value.ToString.Trim + vbCrLf
+                        ' Every row is written; the grids have no new-row placeholder.
+                        For Irow As Long = 0 To dg.RowCount - 1
+                            ' Both grids hold code and name in columns 1 and 2; an empty cell value
+                            ' throws on ToString.
+                            newline = newline + dg.Rows.Item(Irow).Cells(1).Value.ToString.Trim + "|" + dg.Rows.Item(Irow).Cells(2).Value.ToString.Trim + vbCrLf
                         Next
                     Case "處置"
                         dg = DataGridView2
 
-                        For Irow As Long = 0 To dg.RowCount - 2
+                        For Irow As Long = 0 To dg.RowCount - 1
                             newline = newline + dg.Rows.Item(Irow).Cells(1).Value.ToString.Trim + "|" + dg.Rows.Item(Irow).Cells(2).Value.ToString.Trim + vbCrLf
                         Next
                 End Select
@@ -219,14 +218,13 @@ Partial Public Class Familiar
                     Case "診斷"
                         dg = DataGridView1
 
-                        If dg.RowCount - 1 > 0 Then
-                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(2).HeaderText.ToString 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
-                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(3).HeaderText.ToString
-                            ' Unlike the text export, this loop includes the grid's last row; grid
-                            ' row Irow goes to sheet row Irow + 2.
+                        If dg.RowCount > 0 Then
+                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText.ToString 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
+                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText.ToString
+                            ' Grid row Irow goes to sheet row Irow + 2.
                             For Irow As Long = 0 To dg.RowCount - 1
-                                oSheet.Cells(CParentID + Irow, 1).value = dg.Rows(Irow).Cells(2).Value
-                                oSheet.Cells(CParentID + Irow, 2).value = dg.Rows(Irow).Cells(3).Value
+                                oSheet.Cells(CParentID + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
+                                oSheet.Cells(CParentID + Irow, 2).value = dg.Rows(Irow).Cells(2).Value
                                 oSheet.Columns("A:A").EntireColumn.AutoFit
                                 oSheet.Columns("B:B").EntireColumn.AutoFit
 
@@ -241,7 +239,7 @@ Partial Public Class Familiar
                     Case "處置"
                         dg = DataGridView2
 
-                        If dg.RowCount - 1 > 0 Then
+                        If dg.RowCount > 0 Then
                             oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText.ToString 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
                             oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText.ToString
                             For Irow As Long = 0 To dg.RowCount - 1

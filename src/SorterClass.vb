@@ -16,9 +16,10 @@ Public Class SorterClass
         Dim Rgt As String = CType(a, TreeNode).Text
         Dim Compare_result As Integer = String.Compare(Lft, Rgt)
         Compare_result *= -1
-        ' "with" entries sort first whatever b is.
+        ' "with" entries sort first, whichever side they are on.
         If CType(a, TreeNode).Text = "with" Then Return -1
         If Microsoft.VisualBasic.Left(CType(a, TreeNode).Text, 5) = "with " Then Return -1
+        If CType(b, TreeNode).Text = "with" OrElse Microsoft.VisualBasic.Left(CType(b, TreeNode).Text, 5) = "with " Then Return 1
         ' Children of a "with weight of" node sort by ImageKey, not text.
         If CType(a, TreeNode).Level > 0 Then
             If CType(a, TreeNode).Parent.Text.ToUpper = "WITH WEIGHT OF" Then

@@ -36,9 +36,9 @@ Partial Public Class Familiar
                 ' The placeholder text together with a missing SelectedValue means no range
                 ' filter.
                 If (Cob_Type.Text <> "請選擇") And Cob_Type.SelectedValue IsNot Nothing Then
-                    ' SelectedValue must hold two bounds joined by "and", with quotes stripped.
-                    ' arr(0) becomes the lower bound and arr(1) the upper bound. A value without a
-                    ' separator leaves arr(1) out of range.
+                    ' SelectedValue must hold two bounds joined by "and", with quotes and the
+                    ' spaces around "and" stripped. arr(0) becomes the lower bound and arr(1) the
+                    ' upper bound. A value without a separator leaves arr(1) out of range.
                     Dim arr As String() = Cob_Type.SelectedValue.ToString.Replace("'", "").Replace("and", ",").Trim.Split(","c)
                     ' OLE DB binds parameters by position, not by name, so CodeA and CodeB must be
                     ' added after the keyword parameters. That matches where their placeholders
@@ -47,8 +47,8 @@ Partial Public Class Familiar
                     Sql_str += " and Left(Code,3) Between @CodeA AND @CodeB "
                     Paramters.Add("CodeA", OleDbType.VarChar)
                     Paramters.Add("CodeB", OleDbType.VarChar)
-                    Paramters("CodeA").Value = arr(0)
-                    Paramters("CodeB").Value = arr(1)
+                    Paramters("CodeA").Value = arr(0).Trim
+                    Paramters("CodeB").Value = arr(1).Trim
                 End If
                 Sql_str &= "  Order By engdesc "
                 Call ShowWaitGif(PBox1, True)
@@ -526,15 +526,15 @@ Partial Public Class Familiar
             End If
 
             If Rb3.Checked Then
-                ' Cell positions differ by mode: Rb3 and Rb2 read the code from cell 2, and the
-                ' other mode reads it from cell 1.
-                Doc_Dept = DataGridView1.CurrentRow.Cells(1).Value.ToString
-                Code = DataGridView1.CurrentRow.Cells(2).Value.ToString
-                Code_Name = DataGridView1.CurrentRow.Cells(3).Value.ToString
+                ' Every mode reads the code from cell 1; Rb3 and Rb2 read the name from cell 2,
+                ' the other mode from cell 3.
+                Doc_Dept = DataGridView1.CurrentRow.Cells(0).Value.ToString
+                Code = DataGridView1.CurrentRow.Cells(1).Value.ToString
+                Code_Name = DataGridView1.CurrentRow.Cells(2).Value.ToString
                 add = DataGridView1.CurrentRow.Cells(4).Value.ToString
             ElseIf Rb2.Checked Then
-                Code = DataGridView1.CurrentRow.Cells(2).Value.ToString
-                Code_Name = DataGridView1.CurrentRow.Cells(3).Value.ToString
+                Code = DataGridView1.CurrentRow.Cells(1).Value.ToString
+                Code_Name = DataGridView1.CurrentRow.Cells(2).Value.ToString
                 add = DataGridView1.CurrentRow.Cells(4).Value.ToString
             Else
                 Code = DataGridView1.CurrentRow.Cells(1).Value.ToString
@@ -608,7 +608,7 @@ Partial Public Class Familiar
 
                 Exit Sub
             End If
-        ElseIf Rb3.Checked = True And e.ColumnIndex = 2 Then
+        ElseIf Rb3.Checked = True And e.ColumnIndex = 1 Then
             If DataGridView1.DataSource Is Nothing Then
                 MsgBox("請先進行搜尋..!!", MsgBoxStyle.Critical, Strings.Left(Me.Text, 7))
                 Exit Sub
