@@ -522,7 +522,7 @@ Partial Public Class Familiar
 
         Select Case vFiles
             Case "Out"
-                mypath = driveUsb & "TXTData\" & vFiles
+                mypath = driveUsb & IO.Path.Combine("TXTData", vFiles)
 
                 If Not System.IO.Directory.Exists(mypath) Then '檢查有無資料夾
                     System.IO.Directory.CreateDirectory(mypath) '建立資料夾
@@ -534,7 +534,7 @@ Partial Public Class Familiar
 
             Case "IN"
                 FileSel = OpenFileDialog1.FileName
-                mypath = driveUsb & "TXTData\" & vFiles
+                mypath = driveUsb & IO.Path.Combine("TXTData", vFiles)
                 If Not System.IO.Directory.Exists(mypath) Then '檢查有無資料夾
                     System.IO.Directory.CreateDirectory(mypath) '建立資料夾
                 End If

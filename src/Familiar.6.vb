@@ -32,7 +32,7 @@ Partial Public Class Familiar
 
                 ' Loop until EOF (end of file).
                 While Not EOF(cnt + 1)
-                    Dim mystr As String = LineInput(cnt + 1) & vbNewLine
+                    Dim mystr As String = LineInput(cnt + 1)
                     myString.Add(mystr)
                 End While
 

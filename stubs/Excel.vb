@@ -1,7 +1,8 @@
 ' Stand-in for Microsoft.Office.Interop.Excel: Excel is a host program reached through COM, and
 ' neither runs here. Only the members that Familiar.ExcelData calls. A workbook keeps the cells it
-' is given and saves them to, and reopens them from, a plain text file, one line a cell:
-' sheet name, row, column and value, separated by tabs. Column widths and borders are not kept.
+' is given and saves them to, and reopens them from, a plain text file: a line with a sheet's name,
+' then a line a cell with sheet name, row, column and value, separated by tabs. Column widths and
+' borders are not kept.
 Namespace Global.Microsoft.Office.Interop.Excel
 
     Public Class Application
@@ -42,7 +43,8 @@ Namespace Global.Microsoft.Office.Interop.Excel
             Active = New Workbook
             For Each line As String In System.IO.File.ReadAllLines(filename)
                 Dim f As String() = line.Split(ControlChars.Tab)
-                If f.Length = 4 Then Active.AddSheet(f(0)).Cells(CInt(f(1)), CInt(f(2))).Value = f(3)
+                Dim sheet As Worksheet = Active.AddSheet(f(0))
+                If f.Length = 4 Then sheet.Cells(CInt(f(1)), CInt(f(2))).Value = f(3)
             Next
             Return Active
         End Function
@@ -82,6 +84,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
         Public Sub SaveAs(ByVal filename As String)
             Dim lines As New List(Of String)
             For Each sheet As Worksheet In list
+                lines.Add(sheet.Name)
                 For Each cell As KeyValuePair(Of Tuple(Of Integer, Integer), Object) In sheet.Values
                     lines.Add(String.Join(ControlChars.Tab, sheet.Name, cell.Key.Item1, cell.Key.Item2, cell.Value))
                 Next

@@ -2,6 +2,9 @@ Imports System.Collections.Concurrent
 Imports System.Reflection
 Imports System.Threading
 
+' The tests share the program's module fields (cntxt), so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the tests' form work on one thread, as the program runs it, and answers every modal
 ''' dialog (message box, file dialog, frmContent) that the work opens.
@@ -32,9 +35,12 @@ Friend Module UI
         Using done As New ManualResetEventSlim
             work.Add(Sub()
                          Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                         ' A dialog is answered at the tick after the one that first sees it, once
+                         ' its Load (which may pump messages itself) has ended.
+                         Dim sighted As New HashSet(Of Form)
                          AddHandler timer.Tick, Sub()
                                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                                        If f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then
+                                                        If f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso Not sighted.Add(f) Then
                                                             seen.Add(DialogText(f))
                                                             If look IsNot Nothing Then look(f)
                                                             f.DialogResult = reply
@@ -54,6 +60,15 @@ Friend Module UI
         End Using
         If err IsNot Nothing Then Throw New Exception(err.ToString, err)
         Return seen
+    End Function
+
+    ''' <summary>
+    ''' The value of a call made on the form thread.
+    ''' </summary>
+    Public Function Run(Of T)(ByVal fn As Func(Of T)) As T
+        Dim value As T
+        Run(Sub() value = fn())
+        Return value
     End Function
 
     Private Function DialogText(ByVal f As Form) As String
