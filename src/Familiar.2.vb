@@ -80,6 +80,8 @@ Partial Public Class Familiar
     ''' </summary>
     Private Sub Familiar_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Timer1.Dispose()
+        ' Mono raises Disposed again on a nested Dispose (.NET ignores it), so the handler is detached first.
+        RemoveHandler Me.Disposed, AddressOf Familiar_Disposed
         Me.Dispose()
         End
     End Sub

@@ -370,9 +370,10 @@ Partial Public Class Familiar
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' The manual is expected beside the executable and opens in the default PDF handler; the
         ' message title uses the first seven characters of the form caption.
-        Dim AppPath As Object = Application.StartupPath & "\操作手冊.pdf"
+        Dim AppPath As Object = IO.Path.Combine(Application.StartupPath, "操作手冊.pdf")
         If System.IO.File.Exists(AppPath) Then
-            Process.Start(AppPath)
+            ' Mono's shell execute does not reach the desktop's opener, so on Linux xdg-open is called.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & AppPath & """") Else Process.Start(AppPath)
         Else
             MsgBox("找不到檔案。", MsgBoxStyle.Critical, Strings.Left(Me.Text, 7))
         End If

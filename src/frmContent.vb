@@ -54,9 +54,8 @@ Public Class frmContent
         _tabPos = 0
         _SpaceChar = "  "
 
-        ' RichTextBox stores each CRLF as a single character, so the four-character separator
-        ' takes two positions in the text. Selection offsets must advance by 2, not 4.
-        Dim TabLen As Integer = _CCMark.Length / 2
+        ' RichTextBox on .NET stores each CRLF as a single character, Mono's as two, so each
+        ' entry starts where the box's own text ends.
 
         _dataTable = CM.GetData(_dataSQL, cntxt, Nothing)
         _rowNum = _dataTable.Rows.Count
@@ -208,7 +207,8 @@ Public Class frmContent
 
             Dim _dataLen As String
             ' First pass builds the whole text and records each entry's start and length. Example:
-            ' "A01 : Typhoid" (13 chars) at 0 puts the next entry at 15. Other entries are
+            ' "A01 : Typhoid" (13 chars) at 0 puts the next entry where the box's text then ends
+            ' (15 on .NET). Other entries are
             ' indented by two spaces, and a leading "|" is replaced by that indent.
             For j As Integer = 0 To UBound(_allData, 1)
                 If j Mod 17 = 0 Then
@@ -220,7 +220,7 @@ Public Class frmContent
                         ' Text discards earlier selection formatting.
                         Me.txtDesc1.Text = Me.txtDesc1.Text & _allData(j) & _CCMark
                         _allDataLen(j) = _allData(j).Length
-                        _tabPos = _tabPos + _allData(j).Length + TabLen
+                        _tabPos = Me.txtDesc1.TextLength
                     End If
                 Else
                     If _allData(j) <> "" Then
@@ -231,7 +231,7 @@ Public Class frmContent
                             _allShowType(j) = "2"
                             Me.txtDesc1.Text = Me.txtDesc1.Text & _dataLen & _CCMark
                             _allDataLen(j) = _dataLen.Length
-                            _tabPos = _tabPos + _dataLen.Length + TabLen
+                            _tabPos = Me.txtDesc1.TextLength
                         Else
                             _dataLen = _SpaceChar & _allData(j)
                             _allPos(j) = _tabPos
@@ -239,7 +239,7 @@ Public Class frmContent
                             _allShowType(j) = "3"
                             Me.txtDesc1.Text = Me.txtDesc1.Text & _dataLen & _CCMark
                             _allDataLen(j) = _dataLen.Length
-                            _tabPos = _tabPos + _dataLen.Length + TabLen
+                            _tabPos = Me.txtDesc1.TextLength
                         End If
                     End If
                 End If

@@ -83,12 +83,17 @@ Public Class DiagnosisTests
                    f.But_Srch.PerformClick()
                End Sub)
         Dim shown As frmContent = Nothing
-        Dim desc = "", excludes = "", mark = ""
+        Dim desc = "", excludes = "", mark = "", styles = ""
         UI.Run(Sub() UI.ClickCell(f.DataGridView1, 1, 0), look:=Sub(d)
                                                                  shown = TryCast(d, frmContent)
                                                                  desc = shown.txtDesc1.Text
                                                                  excludes = shown.txtex11.Text
                                                                  mark = If(shown.Label4.Visible, shown.Label4.Text, "")
+                                                                 ' The last letter of each entry carries that entry's style.
+                                                                 For Each entry In {"Septicemia NOS", "A41 : Other sepsis"}
+                                                                     shown.txtDesc1.Select(desc.IndexOf(entry) + entry.Length - 1, 1)
+                                                                     styles &= shown.txtDesc1.SelectionFont.Bold & " "
+                                                                 Next
                                                              End Sub)
         Assert.Equal("A41.9", shown.txtCode1.Text)
         Assert.Contains("A41.9 : Sepsis, unspecified organism", desc)
@@ -96,6 +101,7 @@ Public Class DiagnosisTests
         Assert.Contains("A41 : Other sepsis", desc)
         Assert.Contains("A41 : neonatal (P36.-)", excludes)
         Assert.Equal("MCC", mark)
+        Assert.Equal("False True ", styles)
     End Sub
 
     <Fact>
