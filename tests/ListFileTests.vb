@@ -3,17 +3,19 @@
 ''' </summary>
 Public Class ListFileTests
     ''' <summary>
-    ''' Clicks an export button; the save dialog keeps the file name the program gives it.
-    ''' Returns that file's path and the dialogs' texts.
+    ''' Clicks an export button; the save dialog is cancelled and so keeps the file name the
+    ''' program gives it. Returns that file's path and the dialogs' texts.
     ''' </summary>
     Private Function Export(ByVal f As Familiar, ByVal button As Button, ByRef seen As List(Of String)) As String
-        Dim file = ""
-        seen = UI.Run(Sub() button.PerformClick(), DialogResult.Cancel, Sub(d) If TypeOf d IsNot frmContent Then file = f.SaveFileDialog1.FileName)
+        seen = UI.Run(Sub() button.PerformClick(), DialogResult.Cancel)
         Return f.SaveFileDialog1.FileName
     End Function
 
+    ''' <summary>
+    ''' Clicks an import button and picks file in the open dialog.
+    ''' </summary>
     Private Sub Import(ByVal f As Familiar, ByVal button As Button, ByVal file As String)
-        UI.Run(Sub() button.PerformClick(), DialogResult.Cancel, Sub(d) If d.Text = "聯凱生醫資訊開發" OrElse f.OpenFileDialog1.FileName = "" Then f.OpenFileDialog1.FileName = file)
+        UI.Run(Sub() button.PerformClick(), DialogResult.Cancel, Sub(d) If d.Text = f.OpenFileDialog1.Title Then f.OpenFileDialog1.FileName = file)
     End Sub
 
     <Fact>
