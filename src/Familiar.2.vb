@@ -67,7 +67,7 @@ Partial Public Class Familiar
 
         Call GetData_Combo(Comb1)
 
-        ' Rb3_Click sets the same position again when it shows this group.
+        ' Rb3_Click puts it in GroupBox6's place when it shows this group.
         GroupBox11.Location = New Point(648, 65)
         GroupBox11.Visible = False
         Cob_Type.Visible = False
@@ -210,7 +210,7 @@ Partial Public Class Familiar
             But_Srch2.Visible = False
             GroupBox7.Visible = False
             GroupBox6.Visible = False
-            GroupBox11.Location = New Point(648, 65)
+            GroupBox11.Location = GroupBox6.Location
             GroupBox11.Visible = True
             ' As in Rb2_CheckedChanged, the combo is unbound before Items is cleared.
             Cob_Type.DataSource = Nothing

@@ -539,7 +539,7 @@ Partial Public Class Familiar
                     System.IO.Directory.CreateDirectory(mypath) '建立資料夾
                 End If
 
-                mypath &= "\" & OpenFileDialog1.SafeFileName
+                mypath = IO.Path.Combine(mypath, OpenFileDialog1.SafeFileName)
 
                 If System.IO.File.Exists(FileSel) Then '檢查有無檔案
                     ' An existing file with the same name is kept and not overwritten. The path is

@@ -221,7 +221,7 @@ Partial Public Class Familiar
         If Rad6.Checked Then
             GroupBox9.Visible = False
             GroupBox10.Visible = False
-            GroupBox12.Location = New Point(649, 67)
+            GroupBox12.Location = GroupBox9.Location
             GroupBox12.Visible = True
             Txt2.Text = ""
             Txt2.Visible = True
@@ -526,8 +526,7 @@ Partial Public Class Familiar
             End If
 
             If Rb3.Checked Then
-                ' Every mode reads the code from cell 1; Rb3 and Rb2 read the name from cell 2,
-                ' the other mode from cell 3.
+                ' Every mode reads the code from cell 1 and the name from cell 2.
                 Doc_Dept = DataGridView1.CurrentRow.Cells(0).Value.ToString
                 Code = DataGridView1.CurrentRow.Cells(1).Value.ToString
                 Code_Name = DataGridView1.CurrentRow.Cells(2).Value.ToString
@@ -538,7 +537,7 @@ Partial Public Class Familiar
                 add = DataGridView1.CurrentRow.Cells(4).Value.ToString
             Else
                 Code = DataGridView1.CurrentRow.Cells(1).Value.ToString
-                Code_Name = DataGridView1.CurrentRow.Cells(3).Value.ToString
+                Code_Name = DataGridView1.CurrentRow.Cells(2).Value.ToString
                 add = DataGridView1.CurrentRow.Cells(4).Value.ToString
             End If
 
@@ -595,9 +594,9 @@ Partial Public Class Familiar
             If e.ColumnIndex = 1 Or e.ColumnIndex = 2 Then
                 Dim ii As Integer = e.RowIndex '記錄選到的RowsIndex.
                 Dim jj As Integer = e.ColumnIndex '記錄選到的ColumnIndex.
-                ' The code comes from the first selected cell, which is the clicked cell after a
-                ' single click. An empty result opens no detail form.
-                icd10code = Sql.FixCode(DataGridView1.SelectedCells.Item(0).Value.ToString)
+                ' The code comes from the clicked row's Code cell, so a click on either cell
+                ' opens the row's own code. An empty result opens no detail form.
+                icd10code = Sql.FixCode(DataGridView1.Rows(ii).Cells(1).Value.ToString)
                 If Not (icd10code = "") Then
                     Dim frm_cont As New frmContent() '呼叫內容頁面
                     frm_cont.icdCode = icd10code

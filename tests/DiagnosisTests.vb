@@ -84,7 +84,8 @@ Public Class DiagnosisTests
                End Sub)
         Dim shown As frmContent = Nothing
         Dim desc = "", excludes = "", mark = "", styles = ""
-        UI.Run(Sub() UI.ClickCell(f.DataGridView1, 1, 0), look:=Sub(d)
+        ' A click on the description opens the row's code too.
+        UI.Run(Sub() UI.ClickCell(f.DataGridView1, 2, 0), look:=Sub(d)
                                                                  shown = TryCast(d, frmContent)
                                                                  desc = shown.txtDesc1.Text
                                                                  excludes = shown.txtex11.Text
@@ -123,7 +124,7 @@ Public Class DiagnosisTests
         Dim f = UI.Open()
         PickByDepartment(f, True, "腎臟內科", "Acute kidney failure, unspecified")
         UI.Run(Sub() UI.ClickCell(f.DataGridView1, 4, 0))
-        Assert.Equal({"住院|N17.9|腎臟內科|Acute kidney failure, unspecified"}, UI.Rows("select Type, Code, Dept, Number_Str from ICD10_FL_CM"))
+        Assert.Equal({"住院|N17.9|Acute kidney failure, unspecified|腎臟內科|Acute kidney failure, unspecified"}, UI.Rows("select Type, Code, Code_Name, Dept, Number_Str from ICD10_FL_CM"))
     End Sub
 
     Private Sub Store(ByVal ParamArray codes() As String)

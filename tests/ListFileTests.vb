@@ -12,11 +12,11 @@ Public Class ListFileTests
     End Function
 
     ''' <summary>
-    ''' Clicks an import button and picks file in the open dialog.
+    ''' Clicks an import button and picks file in the open dialog. Returns the dialogs' texts.
     ''' </summary>
-    Private Sub Import(ByVal f As Familiar, ByVal button As Button, ByVal file As String)
-        UI.Run(Sub() button.PerformClick(), DialogResult.Cancel, Sub(d) If d.Text = f.OpenFileDialog1.Title Then f.OpenFileDialog1.FileName = file)
-    End Sub
+    Private Function Import(ByVal f As Familiar, ByVal button As Button, ByVal file As String) As List(Of String)
+        Return UI.Run(Sub() button.PerformClick(), DialogResult.Cancel, Sub(d) If d.Text = f.OpenFileDialog1.Title Then f.OpenFileDialog1.FileName = file)
+    End Function
 
     <Fact>
     Public Sub MyDiagnosesExportAndImportBackWhole()
@@ -36,6 +36,10 @@ Public Class ListFileTests
         Import(f, f.Button1, changed)
         Assert.Equal({"A00.9|Cholera NOS", "I10|Essential (primary) hypertension", "N17.9|Acute kidney failure, unspecified"},
                      UI.Rows("select Code, Code_Name from ICD10_FL_CM order by Code"))
+        ' A file of a name imported before: the earlier copy is kept and read again.
+        IO.File.WriteAllText(changed, "A00.9|Cholera")
+        Assert.Contains(Import(f, f.Button1, changed), Function(t) t.Contains("文字檔匯入處理完成"))
+        Assert.Equal("A00.9|Cholera NOS", UI.Rows("select Code, Code_Name from ICD10_FL_CM order by Code")(0))
         Assert.Equal(3, f.DataGridView1.RowCount)
     End Sub
 

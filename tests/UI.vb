@@ -35,14 +35,17 @@ Friend Module UI
         Using done As New ManualResetEventSlim
             work.Add(Sub()
                          Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-                         ' A dialog is answered at the tick after the one that first sees it, once
-                         ' its Load (which may pump messages itself) has ended.
-                         Dim sighted As New HashSet(Of Form)
+                         ' A dialog is answered once, at the tick after the one that first sees it,
+                         ' once its Load (which may pump messages itself) has ended.
+                         Dim sighted As New HashSet(Of Form), answered As New HashSet(Of Form)
                          AddHandler timer.Tick, Sub()
                                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                                        If f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None AndAlso Not sighted.Add(f) Then
+                                                        If f.Modal AndAlso f.Visible AndAlso Not sighted.Add(f) AndAlso answered.Add(f) Then
                                                             seen.Add(DialogText(f))
                                                             If look IsNot Nothing Then look(f)
+                                                            ' Mono shows a file dialog again in the same form, which still holds
+                                                            ' the last answer.
+                                                            f.DialogResult = DialogResult.None
                                                             f.DialogResult = reply
                                                         End If
                                                     Next
