@@ -29,6 +29,7 @@ Public Class CM
             Return dt
         Catch ex As Exception
             MsgBox(ex.ToString)
+            con.Close()
             Return dt
         End Try
     End Function
@@ -86,9 +87,9 @@ Public Class CM
     ''' Returns the affected row count, or 0 after showing the SQL when it fails.
     ''' </summary>
     Public Function ExecuteSQL(ByVal Path_A As String, ByVal strSQL As String, Optional ByVal Paramters As System.Data.OleDb.OleDbParameterCollection = Nothing) As Integer
+        Dim cn As OleDb.OleDbConnection = Nothing
         Try
             Dim cmd As OleDb.OleDbCommand
-            Dim cn As OleDb.OleDbConnection
             cn = New OleDb.OleDbConnection(Path_A)
             cn.Open()
             cmd = New OleDb.OleDbCommand(strSQL, cn)
@@ -102,6 +103,7 @@ Public Class CM
             Return RecordAffected
         Catch ex As Exception
             MsgBox(strSQL)
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Function
     ''' <summary>

@@ -187,7 +187,7 @@ Partial Public Class Familiar
 
                     End If
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
 
             Case Else
@@ -534,8 +534,8 @@ Partial Public Class Familiar
         If Showtype = True Then
             p.Visible = True
             p.Image = My.Resources.Resource1.loadingpic
-            p.Height = My.Resources.Resource1.loadingpic.Height
-            p.Width = My.Resources.Resource1.loadingpic.Width
+            p.Height = p.Image.Height
+            p.Width = p.Image.Width
         Else
             p.Visible = False
         End If

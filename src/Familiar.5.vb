@@ -387,7 +387,7 @@ Partial Public Class Familiar
                     p.Add("Code_Name", OleDbType.VarChar)
                     p.Item("Type").Value = Type
                     p.Item("Code").Value = Code.Trim
-                    p.Item("Code_Name").Value = Code_Name
+                    p.Item("Code_Name").Value = Code_Name.Trim
 
 
                     Try
@@ -583,7 +583,8 @@ Partial Public Class Familiar
         ' details are not shown.
         Try
             Out_Txt("Out")    '匯出檔案txt
-            MsgBox("文字檔 匯出處理完成" & vbNewLine & vbNewLine & "已儲存至  " & SaveFileDialog1.FileName, vbInformation, "聯凱生醫資訊開發")
+            ' A cancelled save dialog leaves no file name and nothing to report.
+            If SaveFileDialog1.FileName <> "" Then MsgBox("文字檔 匯出處理完成" & vbNewLine & vbNewLine & "已儲存至  " & SaveFileDialog1.FileName, vbInformation, "聯凱生醫資訊開發")
         Catch exc As Exception
             MsgBox("文字檔 匯出處理失敗", vbCritical, "聯凱生醫資訊開發")
         End Try
@@ -608,7 +609,7 @@ Partial Public Class Familiar
 
         Try
             Out_Txt("Out")    '匯出檔案txt
-            MsgBox("文字檔 匯出處理完成" & vbNewLine & vbNewLine & "已儲存至  " & SaveFileDialog1.FileName, vbInformation, "聯凱生醫資訊開發")
+            If SaveFileDialog1.FileName <> "" Then MsgBox("文字檔 匯出處理完成" & vbNewLine & vbNewLine & "已儲存至  " & SaveFileDialog1.FileName, vbInformation, "聯凱生醫資訊開發")
         Catch exc As Exception
             MsgBox("文字檔 匯出處理失敗", vbCritical, "聯凱生醫資訊開發")
         End Try

@@ -33,15 +33,16 @@ Partial Public Class Familiar
                 ' Loop until EOF (end of file).
                 While Not EOF(cnt + 1)
                     Dim mystr As String = LineInput(cnt + 1)
-                    myString.Add(mystr)
+                    ' Lines without a pipe, such as the blank line that ends an exported file, are
+                    ' skipped.
+                    If InStr(mystr, "|") > 0 Then myString.Add(mystr)
                 End While
 
                 dt.Columns.Add("Code")
                 dt.Columns.Add("CodeName")
 
-                Do
-                    ' Each line needs at least one pipe or arrs(1) throws; text after a second
-                    ' pipe is ignored.
+                Do While i < myString.Count
+                    ' Text after a second pipe is ignored.
                     Dim arrs() As String = Split(myString(i), "|")
                     Dim rDP As DataRow
 
@@ -62,7 +63,7 @@ Partial Public Class Familiar
                     rDP = dt.LoadDataRow(New Object() _
         {dr("Code"), dr("CodeName")}, False)
                     i = i + 1
-                Loop Until i = myString.Count - 1
+                Loop
 
                 Dim itab As Long
                 'Update ICD10_FL Table
@@ -75,8 +76,8 @@ Partial Public Class Familiar
                         End If
                     Next
 
-                    ' The helpers catch and show their own database errors, so this Catch only
-                    ' sees exceptions raised outside them.
+                    ' The helpers show their own database errors and then throw them on to this
+                    ' Catch.
                     MsgBox("文字檔匯入處理完成", MsgBoxStyle.Information, "範例軟體工作室")
                 Catch myError As Exception
                     MsgBox("文字檔匯入處理失敗", MsgBoxStyle.Critical, "範例軟體工作室")
@@ -95,7 +96,11 @@ Partial Public Class Familiar
             Case "Out"
                 SaveFileDialog1.FileName = filename4
                 SaveFileDialog1.Filter = "純文字檔案(*.txt)|*.txt"
-                SaveFileDialog1.ShowDialog()
+                If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then
+                    ' Nothing is written; the empty name tells the caller.
+                    SaveFileDialog1.FileName = ""
+                    Exit Sub
+                End If
 
 
                 Debug.Print(SaveFileDialog1.FileName)
@@ -178,6 +183,10 @@ Partial Public Class Familiar
         {dr("Code"), dr("CodeName")}, False)
                     i = i + 1
                 Loop Until oSheet.Cells(i + CParentID, 1).Value = "" And oSheet.Cells(i + CParentID, 2).Value = ""
+                oExcel.Workbooks.Close() '關閉工作簿容器
+                oExcel.Quit() '關閉excel應用程式
+                NAR(oSheet)
+                NAR(oExcel)
 
                 Dim itab As Long
                 'Update ICD10_FL Table
@@ -321,9 +330,11 @@ Partial Public Class Familiar
         cmdparams("Code").Value = Dp.Rows(k).Item("Code").ToString
         cmdparams("Code_Name").Value = Dp.Rows(k).Item("CodeName").ToString
         Try
-            Sql.ExecuteSQL(cntxt, mySQLstr, cmdparams)
+            ' ExecuteSQL shows its own error and gives 0; the row's code then fails the import.
+            If Sql.ExecuteSQL(cntxt, mySQLstr, cmdparams) = 0 Then Throw New DataException(Dp.Rows(k).Item("Code").ToString)
         Catch myError As Exception
             MsgBox(myError.Message, vbCritical, "")
+            Throw
         End Try
     End Sub
 
@@ -350,9 +361,10 @@ Partial Public Class Familiar
         cmdparams("Code").Value = Dp.Rows(k).Item("Code").ToString
         cmdparams("CodeName").Value = Dp.Rows(k).Item("CodeName").ToString
         Try
-            Sql.ExecuteSQL(cntxt, mySQLstr, cmdparams)
+            If Sql.ExecuteSQL(cntxt, mySQLstr, cmdparams) = 0 Then Throw New DataException(Dp.Rows(k).Item("Code").ToString)
         Catch myError As Exception
             MsgBox(myError.Message, vbCritical, "")
+            Throw
         End Try
     End Sub
 

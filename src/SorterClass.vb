@@ -16,10 +16,11 @@ Public Class SorterClass
         Dim Rgt As String = CType(a, TreeNode).Text
         Dim Compare_result As Integer = String.Compare(Lft, Rgt)
         Compare_result *= -1
-        ' "with" entries sort first, whichever side they are on.
-        If CType(a, TreeNode).Text = "with" Then Return -1
-        If Microsoft.VisualBasic.Left(CType(a, TreeNode).Text, 5) = "with " Then Return -1
-        If CType(b, TreeNode).Text = "with" OrElse Microsoft.VisualBasic.Left(CType(b, TreeNode).Text, 5) = "with " Then Return 1
+        ' "with" entries sort first, whichever side they are on; two of them sort as any two others.
+        Dim aWith As Boolean = CType(a, TreeNode).Text = "with" OrElse Microsoft.VisualBasic.Left(CType(a, TreeNode).Text, 5) = "with "
+        Dim bWith As Boolean = CType(b, TreeNode).Text = "with" OrElse Microsoft.VisualBasic.Left(CType(b, TreeNode).Text, 5) = "with "
+        If aWith And Not bWith Then Return -1
+        If bWith And Not aWith Then Return 1
         ' Children of a "with weight of" node sort by ImageKey, not text.
         If CType(a, TreeNode).Level > 0 Then
             If CType(a, TreeNode).Parent.Text.ToUpper = "WITH WEIGHT OF" Then

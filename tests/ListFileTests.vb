@@ -3,11 +3,11 @@
 ''' </summary>
 Public Class ListFileTests
     ''' <summary>
-    ''' Clicks an export button; the save dialog is cancelled and so keeps the file name the
-    ''' program gives it. Returns that file's path and the dialogs' texts.
+    ''' Clicks an export button and answers the save dialog with reply; OK takes the file name the
+    ''' program gives. Returns the file's path and the dialogs' texts.
     ''' </summary>
-    Private Function Export(ByVal f As Familiar, ByVal button As Button, ByRef seen As List(Of String)) As String
-        seen = UI.Run(Sub() button.PerformClick(), DialogResult.Cancel)
+    Private Function Export(ByVal f As Familiar, ByVal button As Button, ByRef seen As List(Of String), Optional ByVal reply As DialogResult = DialogResult.OK) As String
+        seen = UI.Run(Sub() button.PerformClick(), reply, Sub(d) If reply = DialogResult.OK AndAlso d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick())
         Return f.SaveFileDialog1.FileName
     End Function
 
@@ -26,6 +26,9 @@ Public Class ListFileTests
         Next
         UI.Run(Sub() f.Rb3.PerformClick())
         Dim seen As List(Of String) = Nothing
+        ' A cancelled save dialog writes nothing and reports nothing.
+        Assert.Equal("", Export(f, f.Button2, seen, DialogResult.Cancel))
+        Assert.DoesNotContain(seen, Function(t) t.Contains("文字檔 匯出處理完成"))
         Dim file = Export(f, f.Button2, seen)
         Assert.Contains(seen, Function(t) t.Contains("文字檔 匯出處理完成"))
         Assert.Equal({"N17.9|Acute kidney failure, unspecified", "A00.9|Cholera, unspecified", "I10|Essential (primary) hypertension"},
@@ -54,9 +57,10 @@ Public Class ListFileTests
         Dim seen As List(Of String) = Nothing
         Dim file = Export(f, f.Button5, seen)
         Assert.Equal(3, IO.File.ReadAllLines(file).Count(Function(l) l <> ""))
-        Call New CM().ExecuteSQL(cntxt, "delete from ICD10_FL_PCS where Code='0DTJ0ZZ'")
+        Call New CM().ExecuteSQL(cntxt, "delete from ICD10_FL_PCS where Code='0DTJ4ZZ'")
         Dim changed = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".txt")
-        IO.File.WriteAllText(changed, IO.File.ReadAllText(file).Replace("Open Approach", "Open"))
+        ' A title line without a pipe is skipped, and the last line is read though no line break ends it.
+        IO.File.WriteAllText(changed, "我的常見處置" & vbCrLf & IO.File.ReadAllText(file).Replace("Open Approach", "Open").TrimEnd())
         Import(f, f.Button6, changed)
         Assert.Equal({"0DTJ0ZZ|Resection of Appendix, Open", "0DTJ4ZZ|Resection of Appendix, Percutaneous Endoscopic Approach", "5A1D70Z|Performance of Urinary Filtration, Intermittent, Less than 6 Hours Per Day"},
                      UI.Rows("select Code, Code_Name from ICD10_FL_PCS order by Code"))

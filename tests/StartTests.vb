@@ -54,8 +54,7 @@ Public Class StartTests
         tree.TreeViewNodeSorter = New SorterClass
         tree.Sort()
         Dim top = tree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
-        Assert.Equal({"infant", "newborn"}, top.Skip(2).ToArray())
-        Assert.Equal({"with", "with weight of"}, top.Take(2).OrderBy(Function(t) t).ToArray())
+        Assert.Equal({"with", "with weight of", "infant", "newborn"}, top)
         Assert.Equal({"1", "2", "4"}, weight.Nodes.Cast(Of TreeNode).Select(Function(n) n.ImageKey).ToArray())
     End Sub
 End Class
