@@ -3,7 +3,7 @@ Public Class CM
     ''' <summary>
     ''' Never throws: on failure it shows the error and returns the table, empty or partly filled.
     ''' </summary>
-    Public Function GetData(ByVal sql As String, Optional ByVal Path_old As String = "", Optional ByVal Paramters As System.Data.OleDb.OleDbParameterCollection = Nothing) As DataTable
+    Public Function GetData(ByVal sql As String, Optional ByVal ConnStr As String = "", Optional ByVal Paramters As System.Data.OleDb.OleDbParameterCollection = Nothing) As DataTable
         Dim con As System.Data.OleDb.OleDbConnection = New OleDb.OleDbConnection
         Dim cmd As System.Data.OleDb.OleDbCommand = New OleDbCommand(sql, con)
         ' Copied by name and value; OLE DB binds by position, so order must match the
@@ -15,10 +15,10 @@ Public Class CM
         End If
         Dim da As System.Data.OleDb.OleDbDataAdapter = New OleDbDataAdapter(cmd)
         Dim dt As New DataTable
-        If Path_old = "" Then
+        If ConnStr = "" Then
             con.ConnectionString = cntxt_old
         Else
-            con.ConnectionString = Path_old
+            con.ConnectionString = ConnStr
         End If
         Try
             con.Open()
@@ -86,11 +86,11 @@ Public Class CM
     ''' <summary>
     ''' Returns the affected row count, or 0 after showing the SQL when it fails.
     ''' </summary>
-    Public Function ExecuteSQL(ByVal Path_A As String, ByVal strSQL As String, Optional ByVal Paramters As System.Data.OleDb.OleDbParameterCollection = Nothing) As Integer
+    Public Function ExecuteSQL(ByVal ConnStr As String, ByVal strSQL As String, Optional ByVal Paramters As System.Data.OleDb.OleDbParameterCollection = Nothing) As Integer
         Dim cn As OleDb.OleDbConnection = Nothing
         Try
             Dim cmd As OleDb.OleDbCommand
-            cn = New OleDb.OleDbConnection(Path_A)
+            cn = New OleDb.OleDbConnection(ConnStr)
             cn.Open()
             cmd = New OleDb.OleDbCommand(strSQL, cn)
             If Not Paramters Is Nothing Then

@@ -15,8 +15,8 @@ Partial Public Class Familiar
         Dim newline As String = ""
 
         Dim dg As New DataGridView
-        Dim filename4 As String
-        filename4 = chkFile(Type)
+        Dim filePath As String
+        filePath = chkFile(Type)
         Select Case Type
             Case "IN"
                 Dim dt As New DataTable
@@ -24,7 +24,7 @@ Partial Public Class Familiar
                 Dim i As Long = 0
                 Dim myString As New ArrayList
 
-                OpenFileDialog1.FileName = filename4
+                OpenFileDialog1.FileName = filePath
 
                 ' Open file for input.
                 FileOpen(cnt + 1, OpenFileDialog1.FileName, OpenMode.Input)
@@ -94,7 +94,7 @@ Partial Public Class Familiar
                 End Select
 
             Case "Out"
-                SaveFileDialog1.FileName = filename4
+                SaveFileDialog1.FileName = filePath
                 SaveFileDialog1.Filter = "純文字檔案(*.txt)|*.txt"
                 If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then
                     ' Nothing is written; the empty name tells the caller.

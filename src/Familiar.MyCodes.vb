@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 Partial Public Class Familiar
     Inherits System.Windows.Forms.Form
 
-    Dim QA As String
+    Dim WeekOfYear As String
 
     Public Sub InsDel_data(Optional Sel As String = "", Optional Code As String = "", Optional Code_Name As String = "")
         Dim Type As String = ""
@@ -483,10 +483,10 @@ Partial Public Class Familiar
     End Sub
 
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
-        ' QA holds the week of the year, with weeks starting on Sunday and week 1 being the week
+        ' WeekOfYear counts weeks from Sunday, and week 1 is the week
         ' that contains 1 January, so 1 January is always week 1. The time is dropped through the
         ' date-only string.
-        QA = DatePart(DateInterval.WeekOfYear, CDate(DateTime.Now.ToString("yyyy/MM/dd")), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+        WeekOfYear = DatePart(DateInterval.WeekOfYear, CDate(DateTime.Now.ToString("yyyy/MM/dd")), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
         ' Rebuilt every tick so the clock stays current. The first 7 characters must stay the form
         ' name, because message boxes use them as their caption.
         Me.Text = "常見診斷與處置" & String.Format(" (版本：{0})", "2.0.0.4") & "   " & "現在時間：" & Date.Now.ToString("HH:mm:ss")

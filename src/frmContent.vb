@@ -35,7 +35,7 @@ Public Class frmContent
             _sqlCode += " or (code ='" & Replace(Mid(icdCode, 1, icdCode.Length - i), "'", "''") & "' and flag= false)"
         Next
 
-        Dim _DisplayText, _CCMark As String
+        Dim _DisplayText, _entryEnd As String
         Dim _dataTable As DataTable
         Dim _rowNum As Integer
         Dim _SpaceChar As String
@@ -50,7 +50,7 @@ Public Class frmContent
         _dataSQL += " from icd10_desc where " & _sqlCode & " order by Code Desc"
 
         Me.txtCode1.Text = icdCode
-        _CCMark = vbCrLf & vbCrLf
+        _entryEnd = vbCrLf & vbCrLf
         _tabPos = 0
         _SpaceChar = "  "
 
@@ -63,109 +63,109 @@ Public Class frmContent
         ' With no rows, only txtCode1 is filled, and Label4 keeps its designer default of hidden.
         If _rowNum > 0 Then
 
-            Dim setFemale As Boolean
+            Dim hasText As Boolean
             Dim _celNum As Integer = -1
             ' Each row gets 17 slots: slot 0 holds engdesc and slots 1 to 16 hold other1 to
             ' other16. Positions and lengths are stored as strings and converted back when used.
             Dim _allData(_rowNum * 17 - 1), _allDataLen(_rowNum * 17 - 1), _allPos(_rowNum * 17 - 1), _allShowType(_rowNum * 17 - 1) As String
 
             For i As Integer = 0 To _rowNum - 1
-                setFemale = False '初始設定為False
+                hasText = False '初始設定為False
                 ' _celNum always equals i, so row i fills slots i*17 through i*17+16.
                 _celNum = _celNum + 1
                 _allData(_celNum * 17) = _dataTable.Rows(i)("engdesc").ToString.Trim
-                If _allData(_celNum * 17) <> "" Then setFemale = True '如果第一個取到值即為main term
+                If _allData(_celNum * 17) <> "" Then hasText = True '如果第一個取到值即為main term
 
                 '---------如果other1 to other16有值則接續輸入到陣列裡
                 If _dataTable.Rows(i)("other1").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 1) = _dataTable.Rows(i)("other1").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other2").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 2) = _dataTable.Rows(i)("other2").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other3").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 3) = _dataTable.Rows(i)("other3").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other4").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 4) = _dataTable.Rows(i)("other4").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other5").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 5) = _dataTable.Rows(i)("other5").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other6").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 6) = _dataTable.Rows(i)("other6").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other7").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 7) = _dataTable.Rows(i)("other7").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other8").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 8) = _dataTable.Rows(i)("other8").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other9").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 9) = _dataTable.Rows(i)("other9").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other10").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 10) = _dataTable.Rows(i)("other10").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other11").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 11) = _dataTable.Rows(i)("other11").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other12").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 12) = _dataTable.Rows(i)("other12").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other13").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 13) = _dataTable.Rows(i)("other13").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other14").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 14) = _dataTable.Rows(i)("other14").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other14").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 14) = _dataTable.Rows(i)("other14").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other15").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 15) = _dataTable.Rows(i)("other15").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other16").ToString.Trim <> "" Then
                     _allData(_celNum * 17 + 16) = _dataTable.Rows(i)("other16").ToString.Trim
-                    setFemale = True
+                    hasText = True
                 End If
 
-                ' setFemale is true when any description field is non-empty. If engdesc is blank
+                ' hasText is true when any description field is non-empty. If engdesc is blank
                 ' but an other field has text, slot 0 still becomes "code : " and shows as a main
                 ' term.
-                If setFemale Then
+                If hasText Then
 
                     _allData(_celNum * 17) = _dataTable.Rows(i)("code").ToString.Trim & " : " & _allData(_celNum * 17)
 
@@ -205,7 +205,7 @@ Public Class frmContent
                 End If
             Next
 
-            Dim _dataLen As String
+            Dim _entryText As String
             ' First pass builds the whole text and records each entry's start and length. Example:
             ' "A01 : Typhoid" (13 chars) at 0 puts the next entry where the box's text then ends
             ' (15 on .NET). Other entries are
@@ -218,27 +218,27 @@ Public Class frmContent
                         _allShowType(j) = "1"
                         ' Formatting is applied only after all text is in place, because assigning
                         ' Text discards earlier selection formatting.
-                        Me.txtDesc1.Text = Me.txtDesc1.Text & _allData(j) & _CCMark
+                        Me.txtDesc1.Text = Me.txtDesc1.Text & _allData(j) & _entryEnd
                         _allDataLen(j) = _allData(j).Length
                         _tabPos = Me.txtDesc1.TextLength
                     End If
                 Else
                     If _allData(j) <> "" Then
                         If Microsoft.VisualBasic.Left(_allData(j), 1) = "|" Then
-                            _dataLen = _SpaceChar & Microsoft.VisualBasic.Right(_allData(j), _allData(j).Length - 1)
+                            _entryText = _SpaceChar & Microsoft.VisualBasic.Right(_allData(j), _allData(j).Length - 1)
                             _allPos(j) = _tabPos
 
                             _allShowType(j) = "2"
-                            Me.txtDesc1.Text = Me.txtDesc1.Text & _dataLen & _CCMark
-                            _allDataLen(j) = _dataLen.Length
+                            Me.txtDesc1.Text = Me.txtDesc1.Text & _entryText & _entryEnd
+                            _allDataLen(j) = _entryText.Length
                             _tabPos = Me.txtDesc1.TextLength
                         Else
-                            _dataLen = _SpaceChar & _allData(j)
+                            _entryText = _SpaceChar & _allData(j)
                             _allPos(j) = _tabPos
 
                             _allShowType(j) = "3"
-                            Me.txtDesc1.Text = Me.txtDesc1.Text & _dataLen & _CCMark
-                            _allDataLen(j) = _dataLen.Length
+                            Me.txtDesc1.Text = Me.txtDesc1.Text & _entryText & _entryEnd
+                            _allDataLen(j) = _entryText.Length
                             _tabPos = Me.txtDesc1.TextLength
                         End If
                     End If
