@@ -14,7 +14,7 @@ Partial Public Class Familiar
         Dim cnt As Integer = 0
         Dim newline As String = ""
 
-        Dim dg As New DataGridView
+        Dim dg As DataGridView
         Dim filePath As String
         filePath = chkFile(Type)
         Select Case Type
@@ -44,14 +44,13 @@ Partial Public Class Familiar
                 Do While i < myString.Count
                     ' Text after a second pipe is ignored.
                     Dim arrs() As String = Split(myString(i), "|")
-                    Dim rDP As DataRow
 
                     ' dr is one detached scratch row reused for every line; LoadDataRow copies its
                     ' values into a new row of dt.
                     dr.BeginEdit()
 
-                    dr("Code") = "" & Trim(arrs(0).ToString)
-                    dr("CodeName") = Trim(Trim(arrs(1).ToString))
+                    dr("Code") = Trim(arrs(0))
+                    dr("CodeName") = Trim(arrs(1))
 
                     Debug.Print(dr("Code"))
                     Debug.Print(dr("CodeName"))
@@ -60,7 +59,7 @@ Partial Public Class Familiar
 
                     ' dt has no primary key, so LoadDataRow always appends; a code repeated in the
                     ' file is inserted first and then updated, so the last name wins.
-                    rDP = dt.LoadDataRow(New Object() _
+                    dt.LoadDataRow(New Object() _
         {dr("Code"), dr("CodeName")}, False)
                     i = i + 1
                 Loop
@@ -69,10 +68,10 @@ Partial Public Class Familiar
                 'Update ICD10_FL Table
                 Try
                     For itab = 0 To dt.Rows.Count - 1
-                        If ChkDB_Da(dt.Rows(itab).Item("Code").ToString.Trim, TabControl1.SelectedTab.Text.ToString) Then
-                            UpDB_Da(dt.Rows(itab).Item("Code").ToString.Trim, TabControl1.SelectedTab.Text.ToString, dt, itab)
+                        If ChkDB_Da(dt.Rows(itab).Item("Code").ToString.Trim, TabControl1.SelectedTab.Text) Then
+                            UpDB_Da(dt.Rows(itab).Item("Code").ToString.Trim, TabControl1.SelectedTab.Text, dt, itab)
                         Else
-                            InsDB_Da(TabControl1.SelectedTab.Text.ToString, dt, itab)
+                            InsDB_Da(TabControl1.SelectedTab.Text, dt, itab)
                         End If
                     Next
 
@@ -84,7 +83,7 @@ Partial Public Class Familiar
                 End Try
 
                 'Clear
-                Select Case TabControl1.SelectedTab.Text.ToString
+                Select Case TabControl1.SelectedTab.Text
                     Case "診斷"
                         Clern1()
                         GetMyData()
@@ -105,7 +104,7 @@ Partial Public Class Familiar
 
                 Debug.Print(SaveFileDialog1.FileName)
                 FileOpen(cnt + 1, SaveFileDialog1.FileName, OpenMode.Output)
-                Select Case TabControl1.SelectedTab.Text.ToString
+                Select Case TabControl1.SelectedTab.Text
                     Case "診斷"
                         dg = DataGridView1
 
@@ -138,7 +137,7 @@ Partial Public Class Familiar
     End Sub
 
     Public Sub ExcelData(ByVal Type As String, ByVal vCitem As String, ByVal Type2 As String, Optional ByVal Filename As String = "")
-        Dim dg As New DataGridView
+        Dim dg As DataGridView
         ' Each call starts its own Excel instance.
         Dim oExcel As Object = New Excel.Application
         Dim oBooks As Object
@@ -166,7 +165,6 @@ Partial Public Class Familiar
                 ' The first row is read before any test; reading stops at the first row whose
                 ' columns A and B are both empty.
                 Do
-                    Dim rDP As DataRow
 
                     dr.BeginEdit()
 
@@ -179,7 +177,7 @@ Partial Public Class Familiar
 
                     dr.EndEdit()
 
-                    rDP = dt.LoadDataRow(New Object() _
+                    dt.LoadDataRow(New Object() _
         {dr("Code"), dr("CodeName")}, False)
                     i = i + 1
                 Loop Until oSheet.Cells(i + CParentID, 1).Value = "" And oSheet.Cells(i + CParentID, 2).Value = ""
@@ -228,8 +226,8 @@ Partial Public Class Familiar
                         dg = DataGridView1
 
                         If dg.RowCount > 0 Then
-                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText.ToString 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
-                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText.ToString
+                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
+                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText
                             ' Grid row Irow goes to sheet row Irow + 2.
                             For Irow As Long = 0 To dg.RowCount - 1
                                 oSheet.Cells(CParentID + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
@@ -249,8 +247,8 @@ Partial Public Class Familiar
                         dg = DataGridView2
 
                         If dg.RowCount > 0 Then
-                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText.ToString 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
-                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText.ToString
+                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
+                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText
                             For Irow As Long = 0 To dg.RowCount - 1
                                 oSheet.Cells(CParentID + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
                                 oSheet.Cells(CParentID + Irow, 2).value = dg.Rows(Irow).Cells(2).Value
@@ -293,7 +291,7 @@ Partial Public Class Familiar
         mySQLstr &= " Where Code=@Code "
         cmdparams = New OleDbCommand().Parameters
         cmdparams.Add("Code", OleDbType.VarChar)
-        cmdparams("Code").Value = Code.ToString.Trim
+        cmdparams("Code").Value = Code.Trim
         Try
             Dp = Sql.GetData(mySQLstr, cntxt, cmdparams)
             If Dp.Rows.Count > 0 Then
@@ -382,7 +380,7 @@ Partial Public Class Familiar
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' The manual is expected beside the executable and opens in the default PDF handler; the
         ' message title uses the first seven characters of the form caption.
-        Dim AppPath As Object = IO.Path.Combine(Application.StartupPath, "操作手冊.pdf")
+        Dim AppPath As String = IO.Path.Combine(Application.StartupPath, "操作手冊.pdf")
         If System.IO.File.Exists(AppPath) Then
             ' Mono's shell execute does not reach the desktop's opener, so on Linux xdg-open is called.
             If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & AppPath & """") Else Process.Start(AppPath)

@@ -22,7 +22,7 @@ Partial Public Class Familiar
 
     Private Sub Familiar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A missing database only shows a warning; loading continues into Start_Data.
-        If System.IO.File.Exists(Application.StartupPath.ToString + "\ICD10_FL.mdb") = False Then
+        If System.IO.File.Exists(Application.StartupPath + "\ICD10_FL.mdb") = False Then
             MsgBox("找不到 ICD10_FL.mdb 資料庫")
         End If
         Call Start_Data()

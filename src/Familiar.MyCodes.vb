@@ -408,11 +408,9 @@ Partial Public Class Familiar
                     End Try
 
                 Case "刪除"
-                    Dim Delflag As String = ""
-                    ' MsgBox returns a MsgBoxResult. Stored in a String, it becomes its number,
-                    ' and Val turns it back, e.g. Yes gives "6", which gives 6, matching vbYes.
+                    Dim Delflag As MsgBoxResult
                     Delflag = MsgBox("確定刪除該筆記錄嗎? (Y/N)", vbYesNo, Microsoft.VisualBasic.Left(Me.Text, 7))
-                    Select Case Val(Delflag)
+                    Select Case Delflag
                         Case vbYes
                             InsDel_data(pos, Code, Code_Name)
                             ' The grid is reloaded only after a confirmed delete, so the removed
@@ -484,9 +482,8 @@ Partial Public Class Familiar
 
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         ' WeekOfYear counts weeks from Sunday, and week 1 is the week
-        ' that contains 1 January, so 1 January is always week 1. The time is dropped through the
-        ' date-only string.
-        WeekOfYear = DatePart(DateInterval.WeekOfYear, CDate(DateTime.Now.ToString("yyyy/MM/dd")), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+        ' that contains 1 January, so 1 January is always week 1.
+        WeekOfYear = DatePart(DateInterval.WeekOfYear, Date.Today, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
         ' Rebuilt every tick so the clock stays current. The first 7 characters must stay the form
         ' name, because message boxes use them as their caption.
         Me.Text = "常見診斷與處置" & String.Format(" (版本：{0})", "2.0.0.4") & "   " & "現在時間：" & Date.Now.ToString("HH:mm:ss")
@@ -512,10 +509,10 @@ Partial Public Class Familiar
                 Case IO.DriveType.Removable, IO.DriveType.Fixed, IO.DriveType.Network
                     ' The drive name ends in a backslash, e.g. D:\, so TXTData\ can be appended
                     ' directly.
-                    driveUsb = drives.Item(i).Name.ToString
+                    driveUsb = drives.Item(i).Name
                     Exit For
                 Case Else
-                    driveUsb = drives.Item(0).Name.ToString
+                    driveUsb = drives.Item(0).Name
                     Exit For
             End Select
         Next

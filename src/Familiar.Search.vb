@@ -498,7 +498,7 @@ Partial Public Class Familiar
         End If
         Dim Code = ""
         Dim add = ""
-        Dim Del = ""
+        Dim Del As MsgBoxResult
         Dim Code_Name = ""
         Dim msg = ""
         Dim Class_Doc_id = ""
@@ -575,9 +575,7 @@ Partial Public Class Familiar
                     End Try
                 Case "刪除" '刪除
                     Del = MsgBox("確定刪除該筆記錄嗎? (Y/N)", MsgBoxStyle.YesNo, Strings.Left(Me.Text, 7))
-                    ' The dialog result is kept as text and turned back into a number by Val
-                    ' before it is compared with vbYes.
-                    If Val(Del) = vbYes Then
+                    If Del = vbYes Then
                         Call InsDel_data(add, Code, Code_Name)
                         ' The list is reloaded after a delete, using the same keyword filter from
                         ' Txt_1.

@@ -24,9 +24,7 @@ Public Class SorterClass
         ' Children of a "with weight of" node sort by ImageKey, not text.
         If CType(a, TreeNode).Level > 0 Then
             If CType(a, TreeNode).Parent.Text.ToUpper = "WITH WEIGHT OF" Then
-                Dim X As Char() = CType(a, TreeNode).ImageKey.ToCharArray
-                Dim Y As Char() = CType(b, TreeNode).ImageKey.ToCharArray
-                Return String.Compare(New String(X), New String(Y))
+                Return String.Compare(CType(a, TreeNode).ImageKey, CType(b, TreeNode).ImageKey)
             End If
         End If
 

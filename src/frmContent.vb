@@ -64,101 +64,99 @@ Public Class frmContent
         If _rowNum > 0 Then
 
             Dim hasText As Boolean
-            Dim _celNum As Integer = -1
             ' Each row gets 17 slots: slot 0 holds engdesc and slots 1 to 16 hold other1 to
             ' other16. Positions and lengths are stored as strings and converted back when used.
             Dim _allData(_rowNum * 17 - 1), _allDataLen(_rowNum * 17 - 1), _allPos(_rowNum * 17 - 1), _allShowType(_rowNum * 17 - 1) As String
 
             For i As Integer = 0 To _rowNum - 1
                 hasText = False '初始設定為False
-                ' _celNum always equals i, so row i fills slots i*17 through i*17+16.
-                _celNum = _celNum + 1
-                _allData(_celNum * 17) = _dataTable.Rows(i)("engdesc").ToString.Trim
-                If _allData(_celNum * 17) <> "" Then hasText = True '如果第一個取到值即為main term
+                ' Row i fills slots i*17 through i*17+16.
+                _allData(i * 17) = _dataTable.Rows(i)("engdesc").ToString.Trim
+                If _allData(i * 17) <> "" Then hasText = True '如果第一個取到值即為main term
 
                 '---------如果other1 to other16有值則接續輸入到陣列裡
                 If _dataTable.Rows(i)("other1").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 1) = _dataTable.Rows(i)("other1").ToString.Trim
+                    _allData(i * 17 + 1) = _dataTable.Rows(i)("other1").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other2").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 2) = _dataTable.Rows(i)("other2").ToString.Trim
+                    _allData(i * 17 + 2) = _dataTable.Rows(i)("other2").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other3").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 3) = _dataTable.Rows(i)("other3").ToString.Trim
+                    _allData(i * 17 + 3) = _dataTable.Rows(i)("other3").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other4").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 4) = _dataTable.Rows(i)("other4").ToString.Trim
+                    _allData(i * 17 + 4) = _dataTable.Rows(i)("other4").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other5").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 5) = _dataTable.Rows(i)("other5").ToString.Trim
+                    _allData(i * 17 + 5) = _dataTable.Rows(i)("other5").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other6").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 6) = _dataTable.Rows(i)("other6").ToString.Trim
+                    _allData(i * 17 + 6) = _dataTable.Rows(i)("other6").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other7").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 7) = _dataTable.Rows(i)("other7").ToString.Trim
+                    _allData(i * 17 + 7) = _dataTable.Rows(i)("other7").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other8").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 8) = _dataTable.Rows(i)("other8").ToString.Trim
+                    _allData(i * 17 + 8) = _dataTable.Rows(i)("other8").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other9").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 9) = _dataTable.Rows(i)("other9").ToString.Trim
+                    _allData(i * 17 + 9) = _dataTable.Rows(i)("other9").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other10").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 10) = _dataTable.Rows(i)("other10").ToString.Trim
+                    _allData(i * 17 + 10) = _dataTable.Rows(i)("other10").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other11").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 11) = _dataTable.Rows(i)("other11").ToString.Trim
+                    _allData(i * 17 + 11) = _dataTable.Rows(i)("other11").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other12").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 12) = _dataTable.Rows(i)("other12").ToString.Trim
+                    _allData(i * 17 + 12) = _dataTable.Rows(i)("other12").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other13").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 13) = _dataTable.Rows(i)("other13").ToString.Trim
+                    _allData(i * 17 + 13) = _dataTable.Rows(i)("other13").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other14").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 14) = _dataTable.Rows(i)("other14").ToString.Trim
+                    _allData(i * 17 + 14) = _dataTable.Rows(i)("other14").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other14").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 14) = _dataTable.Rows(i)("other14").ToString.Trim
+                    _allData(i * 17 + 14) = _dataTable.Rows(i)("other14").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other15").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 15) = _dataTable.Rows(i)("other15").ToString.Trim
+                    _allData(i * 17 + 15) = _dataTable.Rows(i)("other15").ToString.Trim
                     hasText = True
                 End If
 
                 If _dataTable.Rows(i)("other16").ToString.Trim <> "" Then
-                    _allData(_celNum * 17 + 16) = _dataTable.Rows(i)("other16").ToString.Trim
+                    _allData(i * 17 + 16) = _dataTable.Rows(i)("other16").ToString.Trim
                     hasText = True
                 End If
 
@@ -167,7 +165,7 @@ Public Class frmContent
                 ' term.
                 If hasText Then
 
-                    _allData(_celNum * 17) = _dataTable.Rows(i)("code").ToString.Trim & " : " & _allData(_celNum * 17)
+                    _allData(i * 17) = _dataTable.Rows(i)("code").ToString.Trim & " : " & _allData(i * 17)
 
                     ' txtCode1 holds icdCode, so only the exact code's row sets the CC/MCC mark.
                     ' Parent rows never change it.
@@ -284,8 +282,8 @@ Public Class frmContent
         If Showtype Then
             p.Visible = True
             p.Image = My.Resources.Resource1.loadingpic
-            p.Height = My.Resources.Resource1.loadingpic.Height
-            p.Width = My.Resources.Resource1.loadingpic.Width
+            p.Height = p.Image.Height
+            p.Width = p.Image.Width
         Else
             p.Visible = False
         End If
