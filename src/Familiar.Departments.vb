@@ -18,10 +18,10 @@ Partial Public Class Familiar
 
 
         Dim i As Long
-        Dim objPRAdap As OleDbParameterCollection
+        Dim cmdparams As OleDbParameterCollection
         Dim objCmd As OleDbCommand = New OleDbCommand
         Dim Tmp_str As String = ""
-        objPRAdap = objCmd.Parameters
+        cmdparams = objCmd.Parameters
 
         ' Which query runs depends on the control's Name string. A renamed control falls into Case
         ' Else and gets an empty list without any error.
@@ -49,10 +49,10 @@ Partial Public Class Familiar
                 End If
 
                 Sql_str &= chkLoge()
-                objPRAdap.Add("dept", OleDbType.VarChar)
-                objPRAdap.Item("dept").Value = Comb_2.Text
+                cmdparams.Add("dept", OleDbType.VarChar)
+                cmdparams.Item("dept").Value = Comb_2.Text
 
-                dt = Sql.GetData(Sql_str, cntxt, objPRAdap)
+                dt = Sql.GetData(Sql_str, cntxt, cmdparams)
                 Try
                     ' If there are no rows, the list stays empty from the clear above.
                     If dt.Rows.Count > 0 Then
@@ -93,11 +93,11 @@ Partial Public Class Familiar
                     Tmp_str = Comb8.Text
                 End If
 
-                objPRAdap.Add("Master_Name", OleDbType.VarChar)
-                objPRAdap.Item("Master_Name").Value = Tmp_str
+                cmdparams.Add("Master_Name", OleDbType.VarChar)
+                cmdparams.Item("Master_Name").Value = Tmp_str
 
                 Try
-                    dt = Sql.GetData(Sql_str, cntxt, objPRAdap)
+                    dt = Sql.GetData(Sql_str, cntxt, cmdparams)
                     If dt.Rows.Count > 0 Then
                         Combo.Items.Clear()
                         For i = 0 To dt.Rows.Count - 1
@@ -156,12 +156,12 @@ Partial Public Class Familiar
                     Sql_str &= " And a.dept=@dept"
                 End If
 
-                objPRAdap.Add("dept", OleDbType.VarChar)
-                objPRAdap.Item("dept").Value = Comb_7.Text
+                cmdparams.Add("dept", OleDbType.VarChar)
+                cmdparams.Item("dept").Value = Comb_7.Text
 
                 Sql_str &= chkLoge_2()
                 Try
-                    dt = Sql.GetData(Sql_str, cntxt, objPRAdap)
+                    dt = Sql.GetData(Sql_str, cntxt, cmdparams)
                     If dt.Rows.Count > 0 Then
                         Combo.Items.Clear()
                         For i = 0 To dt.Rows.Count - 1
@@ -447,7 +447,7 @@ Partial Public Class Familiar
         dt = New DataTable
 
 
-        Dim objPRAdap As OleDbParameterCollection
+        Dim cmdparams As OleDbParameterCollection
         Dim objCmd As OleDbCommand = New OleDbCommand
         Dim Tmp_val As String = ""
         ' The constant MyAdd_Code column gives every grid row the same label text.
@@ -464,14 +464,14 @@ Partial Public Class Familiar
         Sql_str &= " where  1 = 1  "
         ' OLE DB parameters bind by position, not by name. Each Add below must stay in the same
         ' order as its placeholder in Sql_str: dept first, then te or icd9_desc.
-        objPRAdap = objCmd.Parameters
+        cmdparams = objCmd.Parameters
 
 
 
         If Comb_2.Text <> "請選擇" Then
             Sql_str &= " And a.dept=@dept"
-            objPRAdap.Add("dept", OleDbType.VarChar)
-            objPRAdap.Item("dept").Value = Comb_2.Text
+            cmdparams.Add("dept", OleDbType.VarChar)
+            cmdparams.Item("dept").Value = Comb_2.Text
         End If
         Tmp_val = ""
         ' The description filter applies only while Comb_1 is shown and holds a real choice.
@@ -479,15 +479,15 @@ Partial Public Class Familiar
             If Rad_A.Checked Then
                 Tmp_val = Comb_1.Text
                 Sql_str &= " And  a.icd9_desc=@te "
-                objPRAdap.Add("te", OleDbType.VarChar)
-                objPRAdap.Item("te").Value = Tmp_val
+                cmdparams.Add("te", OleDbType.VarChar)
+                cmdparams.Item("te").Value = Tmp_val
             End If
 
 
             If Rad_B.Checked Then
                 Sql_str &= " And  a.icd9_desc=@icd9_desc "
-                objPRAdap.Add("icd9_desc", OleDbType.VarChar)
-                objPRAdap.Item("icd9_desc").Value = Comb_1.Text
+                cmdparams.Add("icd9_desc", OleDbType.VarChar)
+                cmdparams.Item("icd9_desc").Value = Comb_1.Text
             End If
         End If
 
@@ -504,7 +504,7 @@ Partial Public Class Familiar
         Label3.Visible = True
         Application.DoEvents()
         Try
-            dt = Sql.GetData(Sql_str, cntxt, objPRAdap)
+            dt = Sql.GetData(Sql_str, cntxt, cmdparams)
             ' When there are no rows, the grid's DataSource is not reassigned and the status line
             ' turns red.
             If dt.Rows.Count > 0 Then

@@ -144,10 +144,10 @@ Partial Public Class Familiar
         Dim oBook As Object
         Dim oSheet As Excel.Worksheet = New Excel.Worksheet
         Dim Mystr As String = ""
-        Dim RangeBorder_A1B10 As String = ""
+        Dim BorderRange As String = ""
 
 
-        Dim CParentID As Long = 2
+        Dim FirstDataRow As Long = 2
         Select Case Type
             Case "IN"
                 Dim dt As New DataTable
@@ -168,9 +168,9 @@ Partial Public Class Familiar
 
                     dr.BeginEdit()
 
-                    ' CParentID = 2 keeps row 1 for headers, so i = 0 reads sheet row 2.
-                    dr("Code") = "" & Trim(oSheet.Cells(i + CParentID, 1).Value)
-                    dr("CodeName") = "" & Trim(oSheet.Cells(i + CParentID, 2).Value)
+                    ' FirstDataRow = 2 keeps row 1 for headers, so i = 0 reads sheet row 2.
+                    dr("Code") = "" & Trim(oSheet.Cells(i + FirstDataRow, 1).Value)
+                    dr("CodeName") = "" & Trim(oSheet.Cells(i + FirstDataRow, 2).Value)
 
                     Debug.Print(dr("Code"))
                     Debug.Print(dr("CodeName"))
@@ -180,7 +180,7 @@ Partial Public Class Familiar
                     dt.LoadDataRow(New Object() _
         {dr("Code"), dr("CodeName")}, False)
                     i = i + 1
-                Loop Until oSheet.Cells(i + CParentID, 1).Value = "" And oSheet.Cells(i + CParentID, 2).Value = ""
+                Loop Until oSheet.Cells(i + FirstDataRow, 1).Value = "" And oSheet.Cells(i + FirstDataRow, 2).Value = ""
                 oExcel.Workbooks.Close() '關閉工作簿容器
                 oExcel.Quit() '關閉excel應用程式
                 NAR(oSheet)
@@ -226,19 +226,19 @@ Partial Public Class Familiar
                         dg = DataGridView1
 
                         If dg.RowCount > 0 Then
-                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
-                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText
+                            oSheet.Cells(FirstDataRow - 1, 1).value = dg.Columns(1).HeaderText 'FirstDataRow = 2 oSheet.Cells(FirstDataRow - 1, 1) cell 建立 {第一個為行，第二個為行位置}
+                            oSheet.Cells(FirstDataRow - 1, 2).value = dg.Columns(2).HeaderText
                             ' Grid row Irow goes to sheet row Irow + 2.
                             For Irow As Long = 0 To dg.RowCount - 1
-                                oSheet.Cells(CParentID + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
-                                oSheet.Cells(CParentID + Irow, 2).value = dg.Rows(Irow).Cells(2).Value
+                                oSheet.Cells(FirstDataRow + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
+                                oSheet.Cells(FirstDataRow + Irow, 2).value = dg.Rows(Irow).Cells(2).Value
                                 oSheet.Columns("A:A").EntireColumn.AutoFit
                                 oSheet.Columns("B:B").EntireColumn.AutoFit
 
                                 ' The border goes on row Irow + 1, one behind the data just
                                 ' written: Irow = 0 borders A1:B1, the header row.
-                                RangeBorder_A1B10 = "A" & CStr(Irow + CParentID - 1) & ":B" & CStr(Irow + CParentID - 1)
-                                oSheet.Range(RangeBorder_A1B10).Borders.LineStyle = 1
+                                BorderRange = "A" & CStr(Irow + FirstDataRow - 1) & ":B" & CStr(Irow + FirstDataRow - 1)
+                                oSheet.Range(BorderRange).Borders.LineStyle = 1
 
                             Next
                         End If
@@ -247,16 +247,16 @@ Partial Public Class Familiar
                         dg = DataGridView2
 
                         If dg.RowCount > 0 Then
-                            oSheet.Cells(CParentID - 1, 1).value = dg.Columns(1).HeaderText 'CParentID = 2 oSheet.Cells(CParentID - 1, 1) cell 建立 {第一個為行，第二個為行位置}
-                            oSheet.Cells(CParentID - 1, 2).value = dg.Columns(2).HeaderText
+                            oSheet.Cells(FirstDataRow - 1, 1).value = dg.Columns(1).HeaderText 'FirstDataRow = 2 oSheet.Cells(FirstDataRow - 1, 1) cell 建立 {第一個為行，第二個為行位置}
+                            oSheet.Cells(FirstDataRow - 1, 2).value = dg.Columns(2).HeaderText
                             For Irow As Long = 0 To dg.RowCount - 1
-                                oSheet.Cells(CParentID + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
-                                oSheet.Cells(CParentID + Irow, 2).value = dg.Rows(Irow).Cells(2).Value
+                                oSheet.Cells(FirstDataRow + Irow, 1).value = dg.Rows(Irow).Cells(1).Value
+                                oSheet.Cells(FirstDataRow + Irow, 2).value = dg.Rows(Irow).Cells(2).Value
                                 oSheet.Columns("A:A").EntireColumn.AutoFit
                                 oSheet.Columns("B:B").EntireColumn.AutoFit
 
-                                RangeBorder_A1B10 = "A" & CStr(Irow + CParentID - 1) & ":B" & CStr(Irow + CParentID - 1)
-                                oSheet.Range(RangeBorder_A1B10).Borders.LineStyle = 1
+                                BorderRange = "A" & CStr(Irow + FirstDataRow - 1) & ":B" & CStr(Irow + FirstDataRow - 1)
+                                oSheet.Range(BorderRange).Borders.LineStyle = 1
                             Next
                         End If
                 End Select

@@ -38,7 +38,7 @@ Public Class frmContent
         Dim _DisplayText, _entryEnd As String
         Dim _dataTable As DataTable
         Dim _rowNum As Integer
-        Dim _SpaceChar As String
+        Dim _indent As String
         Dim _tabPos As Integer
 
         _DisplayText = ""
@@ -52,7 +52,7 @@ Public Class frmContent
         Me.txtCode1.Text = icdCode
         _entryEnd = vbCrLf & vbCrLf
         _tabPos = 0
-        _SpaceChar = "  "
+        _indent = "  "
 
         ' RichTextBox on .NET stores each CRLF as a single character, Mono's as two, so each
         ' entry starts where the box's own text ends.
@@ -223,7 +223,7 @@ Public Class frmContent
                 Else
                     If _allData(j) <> "" Then
                         If Microsoft.VisualBasic.Left(_allData(j), 1) = "|" Then
-                            _entryText = _SpaceChar & Microsoft.VisualBasic.Right(_allData(j), _allData(j).Length - 1)
+                            _entryText = _indent & Microsoft.VisualBasic.Right(_allData(j), _allData(j).Length - 1)
                             _allPos(j) = _tabPos
 
                             _allShowType(j) = "2"
@@ -231,7 +231,7 @@ Public Class frmContent
                             _allDataLen(j) = _entryText.Length
                             _tabPos = Me.txtDesc1.TextLength
                         Else
-                            _entryText = _SpaceChar & _allData(j)
+                            _entryText = _indent & _allData(j)
                             _allPos(j) = _tabPos
 
                             _allShowType(j) = "3"
